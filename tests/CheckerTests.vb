@@ -26,7 +26,6 @@ Public Class CheckerTests
         File.Delete(logPath)
         Using run As New ProgramRunner()
             run.Start(installed:=True)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnCheckStart.Enabled))
             Assert.Equal(run.Data.DbServers.Select(Function(s) s & "  "), RowTexts(run))
             Assert.True(run.Ui(Function(f) f.btnServerInformation.Visible))
 
@@ -50,7 +49,6 @@ Public Class CheckerTests
     Public Sub NotInstalledShowsOneSummaryRowRefusedWhenAnyServerIs()
         Using run As New ProgramRunner()
             run.Start(installed:=False)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnCheckStart.Enabled))
             Assert.False(run.Ui(Function(f) f.btnServerInformation.Visible))
 
             run.Click(Function(f) f.btnCheckStart)
@@ -66,7 +64,6 @@ Public Class CheckerTests
             run.Data.DbServers.RemoveAt(1)
             run.Data.DbPassword = run.Data.SqlPassword & "x"
             run.Start(installed:=True)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnCheckStart.Enabled))
 
             run.Click(Function(f) f.btnCheckStart)
             run.WaitForCheckEnd()
@@ -84,7 +81,6 @@ Public Class CheckerTests
             run.Data.RateLimitMbps = rateMbps
             Checker.My.MySettings.Default("MaximumCheckTime") = 2
             run.Start(installed:=False)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnCheckStart.Enabled))
 
             run.Click(Function(f) f.btnCheckStart)
             run.WaitForCheckEnd()
@@ -101,7 +97,6 @@ Public Class CheckerTests
             run.Data.DbServers.RemoveAt(1)
             run.Data.RateLimitMbps = 5
             run.Start(installed:=False)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnCheckStart.Enabled))
 
             run.Click(Function(f) f.btnCheckStart)
             run.WaitFor(Function() run.Ui(Function(f) f.lblSpeedValue.Text <> "0.00"))
@@ -118,7 +113,6 @@ Public Class CheckerTests
     Public Sub ServerInformationButtonShowsTheCloudsText()
         Using run As New ProgramRunner()
             run.Start(installed:=True)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnServerInformation.Enabled))
 
             run.Click(Function(f) f.btnServerInformation)
             Dim dialog As frmServerInformation = Nothing
@@ -136,7 +130,6 @@ Public Class CheckerTests
     Public Sub HelpWithoutABrowserShowsTheError()
         Using run As New ProgramRunner()
             run.Start(installed:=False)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnEnd.Enabled))
 
             run.Click(Function(f) f.lblHelp)
             run.WaitFor(Function() run.LastMessage() IsNot Nothing)
@@ -149,7 +142,6 @@ Public Class CheckerTests
     Public Sub EndButtonClosesTheProgram()
         Using run As New ProgramRunner()
             run.Start(installed:=False)
-            run.WaitFor(Function() run.Ui(Function(f) f.btnEnd.Enabled))
 
             run.Click(Function(f) f.btnEnd)
             run.WaitFor(Function() run.HasEnded)

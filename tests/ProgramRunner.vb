@@ -26,7 +26,6 @@ Public NotInheritable Class ProgramRunner
     Private ReadOnly m_Ended As New ManualResetEventSlim
     Private ReadOnly m_Closing As New Dictionary(Of Form, String)
     Private Shared ReadOnly s_Starts As New BlockingCollection(Of Action)
-    Private Shared ReadOnly s_UiThread As Thread = StartUiThread()
 
     Public Sub New()
         Data.CloudPrefix = String.Format("http://127.0.0.1:{0}/", FreePort())
@@ -35,7 +34,7 @@ Public NotInheritable Class ProgramRunner
         Checker.My.MySettings.Default("MaximumCheckTime") = 60
     End Sub
 
-    Private Shared Function StartUiThread() As Thread
+    Shared Sub New()
         Dim ui As New Thread(Sub()
                                  For Each run As Action In s_Starts.GetConsumingEnumerable()
                                      run()
@@ -43,8 +42,7 @@ Public NotInheritable Class ProgramRunner
                              End Sub) With {.IsBackground = True}
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
-        Return ui
-    End Function
+    End Sub
 
     Private Shared Function FreePort() As Integer
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
@@ -54,7 +52,10 @@ Public NotInheritable Class ProgramRunner
         Return port
     End Function
 
-    ''' <summary>Starts the stand-ins (unless <paramref name="withCloud"/> is False) and the program, and waits for its window.</summary>
+    ''' <summary>
+    ''' Starts the stand-ins (unless <paramref name="withCloud"/> is False) and the program, and waits for its window;
+    ''' with the stand-ins, until it has the server information and its buttons are enabled.
+    ''' </summary>
     Public Sub Start(ByVal installed As Boolean, Optional ByVal withCloud As Boolean = True)
         Checker.My.MySettings.Default("cloudAPIUrl") = Data.CloudPrefix
         Checker.My.MySettings.Default("connectCheckUrl") = Data.CloudPrefix
@@ -79,6 +80,7 @@ Public NotInheritable Class ProgramRunner
                 End Function)
         Dim closer As New Thread(AddressOf CloseMessageBoxes) With {.IsBackground = True}
         closer.Start()
+        If withCloud Then WaitFor(Function() Ui(Function(f) f.btnEnd.Enabled))
     End Sub
 
     Public ReadOnly Property HasEnded As Boolean

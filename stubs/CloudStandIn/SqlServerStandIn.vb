@@ -4,6 +4,8 @@ Imports System.Net.Sockets
 
 Public Class SqlServerStandIn
     Private Const VersionText As String = "SQL Server stand-in (CloudStandIn) 1.0"
+    ''' <summary>The name LOGINACK and ERROR give for the server.</summary>
+    Private Const ServerName As String = "CloudStandIn"
     Private Const PacketPreLogin As Byte = &H12
     Private Const PacketLogin7 As Byte = &H10
     Private Const PacketSqlBatch As Byte = &H1
@@ -136,7 +138,7 @@ Public Class SqlServerStandIn
     Private Shared Function LoginAck(ByVal tdsVersion As UInteger) As Byte()
         Dim token As New MemoryStream
         Dim w As New BinaryWriter(token)
-        Dim name As Byte() = Encoding.Unicode.GetBytes("CloudStandIn")
+        Dim name As Byte() = Encoding.Unicode.GetBytes(ServerName)
         w.Write(CByte(&HAD))
         w.Write(CUShort(1 + 4 + 1 + name.Length + 4))
         w.Write(CByte(1))
@@ -154,7 +156,7 @@ Public Class SqlServerStandIn
         Dim token As New MemoryStream
         Dim w As New BinaryWriter(token)
         Dim text As Byte() = Encoding.Unicode.GetBytes(message)
-        Dim server As Byte() = Encoding.Unicode.GetBytes("CloudStandIn")
+        Dim server As Byte() = Encoding.Unicode.GetBytes(ServerName)
         Dim lineSize As Integer = If(tdsVersion >= Tds72, 4, 2)
         w.Write(CByte(&HAA))
         w.Write(CUShort(4 + 1 + 1 + 2 + text.Length + 1 + server.Length + 1 + lineSize))
