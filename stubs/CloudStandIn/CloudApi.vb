@@ -1,4 +1,4 @@
-' Stand-in for the cloud web API and its file server: GetConnectInfoAll, testfile.txt and Upload.
+' Stand-in for the cloud web API and its file server: GetConnectInfoAll, testfile.txt, Upload and the help page.
 Imports System.Security.Cryptography
 Imports Jalnorex.EpapCloud.EpapWebapi.Model
 Imports Newtonsoft.Json
@@ -77,6 +77,12 @@ Public Class CloudApi
                         count = request.InputStream.Read(chunk, 0, chunk.Length)
                     End While
                     response.StatusCode = 200
+                Case "GET /help"
+                    Dim body As Byte() = Encoding.UTF8.GetBytes("<!DOCTYPE html><html><head><meta charset=""utf-8""><title>ヘルプ</title></head>" &
+                        "<body><p>このページはヘルプページの代わりです (stand-in for the help page).</p></body></html>")
+                    response.ContentType = "text/html; charset=utf-8"
+                    response.ContentLength64 = body.Length
+                    response.OutputStream.Write(body, 0, body.Length)
                 Case Else
                     response.StatusCode = 404
             End Select
