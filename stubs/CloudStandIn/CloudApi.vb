@@ -50,10 +50,7 @@ Public Class CloudApi
                         .DbUserID = m_Data.DbUserID,
                         .DbPassword = EncryptString(m_Data.DbPassword, DesKey),
                         .ServerInformation = m_Data.ServerInformation}
-                    Dim body As Byte() = Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(model))
-                    response.ContentType = "application/json; charset=utf-8"
-                    response.ContentLength64 = body.Length
-                    response.OutputStream.Write(body, 0, body.Length)
+                    WriteText(response, "application/json", JsonConvert.SerializeObject(model))
                 Case "GET /testfile.txt"
                     response.ContentType = "text/plain"
                     response.ContentLength64 = TestFileSize
@@ -78,11 +75,8 @@ Public Class CloudApi
                     End While
                     response.StatusCode = 200
                 Case "GET /help"
-                    Dim body As Byte() = Encoding.UTF8.GetBytes("<!DOCTYPE html><html><head><meta charset=""utf-8""><title>ヘルプ</title></head>" &
+                    WriteText(response, "text/html", "<!DOCTYPE html><html><head><meta charset=""utf-8""><title>ヘルプ</title></head>" &
                         "<body><p>このページはヘルプページの代わりです (stand-in for the help page).</p></body></html>")
-                    response.ContentType = "text/html; charset=utf-8"
-                    response.ContentLength64 = body.Length
-                    response.OutputStream.Write(body, 0, body.Length)
                 Case Else
                     response.StatusCode = 404
             End Select
@@ -90,6 +84,13 @@ Public Class CloudApi
         Catch ex As Exception
             response.Abort()
         End Try
+    End Sub
+
+    Private Shared Sub WriteText(ByVal response As HttpListenerResponse, ByVal mediaType As String, ByVal text As String)
+        Dim body As Byte() = Encoding.UTF8.GetBytes(text)
+        response.ContentType = mediaType & "; charset=utf-8"
+        response.ContentLength64 = body.Length
+        response.OutputStream.Write(body, 0, body.Length)
     End Sub
 
     ''' <summary>Waits until <paramref name="bytes"/> fit the rate limit since <paramref name="watch"/> started.</summary>
