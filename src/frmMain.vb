@@ -43,7 +43,7 @@ Public Class frmMain
 
     Private m_UploadClient As WebClient
 
-    Private m_FilePath As String
+    Private m_DownLoadFileUrl As String
 
     Private m_DownLoadDir As String
 
@@ -100,7 +100,7 @@ Public Class frmMain
         m_NoCheckImage = New Bitmap(Me.GetType().Assembly.GetManifestResourceStream("Jalnorex.Pap05.Tools.ePAPCloudConnectChecker.NoCheck.gif"))
         m_CheckImage = New Bitmap(Me.GetType().Assembly.GetManifestResourceStream("Jalnorex.Pap05.Tools.ePAPCloudConnectChecker.Check.gif"))
         m_CloseImage = New Bitmap(Me.GetType().Assembly.GetManifestResourceStream("Jalnorex.Pap05.Tools.ePAPCloudConnectChecker.Close.png"))
-        m_FilePath = My.Settings.connectCheckUrl + "testfile.txt"
+        m_DownLoadFileUrl = My.Settings.connectCheckUrl + "testfile.txt"
         m_DownLoadDir = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DownLoad")
 
         uclSqlPortResult0.SetState(m_NoCheckImage, PictureBoxSizeMode.Normal, "サーバー情報取得中...", False, Color.Black)
@@ -481,7 +481,7 @@ Public Class frmMain
             DownloadCheckTimer.Start()
             m_Stopwatch.Start()
         End If
-        m_DownLoadClient.DownloadFileAsync(New Uri(m_FilePath), Path.Combine(m_DownLoadDir, String.Format("testfile{0}.txt", m_DownLoadCount + 1)))
+        m_DownLoadClient.DownloadFileAsync(New Uri(m_DownLoadFileUrl), Path.Combine(m_DownLoadDir, String.Format("testfile{0}.txt", m_DownLoadCount + 1)))
     End Sub
 
     Private Sub UpLoadFile()
@@ -495,10 +495,10 @@ Public Class frmMain
         End If
         '送信データ
         Dim apiUrl As String = My.Settings.cloudAPIUrl + "ConnectTest/Upload"
-        Dim url As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "uploadfile.txt")
+        Dim uploadFilePath As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "uploadfile.txt")
         Me.m_IsNextUpload = False
         '非同期的なアップロードを開始する
-        m_UploadClient.UploadFileAsync(New Uri(apiUrl), url)
+        m_UploadClient.UploadFileAsync(New Uri(apiUrl), uploadFilePath)
 
     End Sub
 
@@ -587,14 +587,14 @@ Public Class frmMain
         With Me.lblSpeedTestResult3Upload
             .Font = New Font("MS UI Gothic", 9.75!, FontStyle.Bold, GraphicsUnit.Point, CType(128, Byte))
             If Not m_IsUploadCanceled Then
-                Dim downLoadSpeed As Decimal = CDec(m_MarkerUpload.Value)
+                Dim uploadSpeed As Decimal = CDec(m_MarkerUpload.Value)
 
-                If downLoadSpeed >= 30 Then
+                If uploadSpeed >= 30 Then
                     .Text = "上り回線速度は高速です。"
                     .ForeColor = Color.Blue
                     picSpeedTestStatusUpload.SizeMode = PictureBoxSizeMode.Normal
                     picSpeedTestStatusUpload.Image = m_CheckImage
-                ElseIf downLoadSpeed >= 10 Then
+                ElseIf uploadSpeed >= 10 Then
                     .Text = "上り回線速度は中速です。"
                     .ForeColor = Color.Blue
                     picSpeedTestStatusUpload.SizeMode = PictureBoxSizeMode.Normal
