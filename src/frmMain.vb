@@ -247,7 +247,7 @@ Public Class frmMain
                 m_TotalTime = 0
                 m_TmpTotalTime = 0
                 m_Stopwatch.Reset()
-                m_MarkerUpload.Value = CDec(0.00)
+                m_MarkerUpload.Value = 0D
                 m_ResivedSize = 0
                 m_TmpSize = 0
                 m_IsDownLoadCanceled = False
@@ -733,7 +733,7 @@ Public Class frmMain
             '新しい配列のほうが小さい時
             Dim amari_i As Integer = 0
             For i As Integer = 0 To bytes.Length - 1
-                newBytes(amari_i) = CType(newBytes(amari_i) Xor bytes(i), Byte)
+                newBytes(amari_i) = newBytes(amari_i) Xor bytes(i)
                 amari_i += 1
                 If amari_i >= newBytes.Length Then
                     amari_i = 0
